@@ -1403,6 +1403,29 @@ Public Class Form1
         End Function
     End Structure
 
+    Public Class PairOfPraAndValue
+        Public Name As String
+        Public Value As String
+        Public Sub New(ByVal name As String, ByVal value As String)
+            Me.Name = name
+            Me.Value = value
+        End Sub
+    End Class
+
+    ''署名付きのリクエストURLを作る
+    Private Function MakeRequest(ByVal endpoint As String, ByVal secretKey As String, ByVal params As List(Of PairOfPraAndValue)) As String
+        params.Add(New PairOfPraAndValue("Timestamp", DateTime.UtcNow.ToString("yyyy-MM-dd\THH:mm:ss\Z")))
+        params.Sort(Function(a, b) String.CompareOrdinal(a.Name, b.Name))
+        Dim query As New StringBuilder
+        For Each pair As PairOfPraAndValue In params
+            If query.Length > 0 Then query.Append("&")
+            query.Append(Uri.EscapeDataString(pair.Name) & "=" & Uri.EscapeDataString(pair.Value))
+        Next
+        Dim hmac As New System.Security.Cryptography.HMACSHA256(Encoding.UTF8.GetBytes(secretKey))
+        Dim sign As Byte() = hmac.ComputeHash(Encoding.UTF8.GetBytes("GET" & vbLf & endpoint & vbLf & "/onca/xml" & vbLf & query.ToString()))
+        Return "http://" & endpoint & "/onca/xml?" & query.ToString() & "&Signature=" & Uri.EscapeDataString(Convert.ToBase64String(sign))
+    End Function
+
     Private titles
 
 

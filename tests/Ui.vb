@@ -8,22 +8,44 @@ Imports System.Xml.Serialization
 ''' </summary>
 Public Module Ui
 
-    ''' <summary>Runs body on a new STA thread, as the program runs its forms, and rethrows its failure.</summary>
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly timers As New List(Of Windows.Forms.Timer)
+    Private uiThread As Thread
+
+    ''' <summary>
+    ''' Runs body on the one UI thread of the tests (Mono posts the events of every background worker
+    ''' to the first thread that made a window), rethrows its failure, then closes what it left open.
+    ''' </summary>
     Public Sub Run(ByVal body As Action)
-        Dim failure As Exception = Nothing
-        Dim t As New Thread(Sub()
-                                Try
-                                    body()
-                                Catch ex As Exception
-                                    failure = ex
-                                End Try
-                            End Sub)
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        If Not t.Join(TimeSpan.FromSeconds(90)) Then
-            t.Abort()
-            Throw New TimeoutException("the UI thread did not finish in 90s")
+        If uiThread Is Nothing Then
+            uiThread = New Thread(Sub()
+                                      SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                                      For Each item As Action In work.GetConsumingEnumerable()
+                                          item()
+                                      Next
+                                  End Sub) With {.IsBackground = True}
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.Start()
         End If
+        Dim failure As Exception = Nothing
+        Dim finished As New ManualResetEventSlim
+        work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         timers.ForEach(Sub(t) t.Dispose())
+                         timers.Clear()
+                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                             f.Dispose()
+                         Next
+                         ' takes the quit message that Application.Exit leaves, so that the next test's dialogs stay open
+                         Application.DoEvents()
+                         finished.Set()
+                     End Try
+                 End Sub)
+        If Not finished.Wait(TimeSpan.FromSeconds(90)) Then Throw New TimeoutException("the UI thread did not finish in 90s")
         If failure IsNot Nothing Then Throw New Exception(failure.ToString())
     End Sub
 
@@ -72,6 +94,7 @@ Public Module Ui
     ''' </summary>
     Public Function Answer(ByVal seen As List(Of String), ByVal answers As Dictionary(Of String, Action(Of Form))) As Windows.Forms.Timer
         Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+        timers.Add(timer)
         Dim done As New HashSet(Of Form)
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()

@@ -7,9 +7,9 @@ Public Class ユーザー
     Function TextToCryp(ByVal plainText As String) As String
         ' 共通鍵
         Dim key As Byte() = _
-            Encoding.ASCII.GetBytes("KEY_PLACEHOLDER!")
+            Encoding.ASCII.GetBytes("YOUR_16CHAR_KEY_")
         Dim iv As Byte() = _
-         Encoding.ASCII.GetBytes("IV_PLACE")
+         Encoding.ASCII.GetBytes("YOUR_IV_")
         '呼び出し元に返す変数
         Dim dataBuff As Byte()
 
@@ -71,9 +71,9 @@ Public Class ユーザー
 
             'キー設定 
             Dim keyBuff As Byte() = _
-              Encoding.ASCII.GetBytes("KEY_PLACEHOLDER!")
+              Encoding.ASCII.GetBytes("YOUR_16CHAR_KEY_")
             Dim ivBuff As Byte() = _
-             Encoding.ASCII.GetBytes("IV_PLACE")
+             Encoding.ASCII.GetBytes("YOUR_IV_")
 
 
             '暗号化された文字列はStringのままでは保存されないため文字列をbyte[]にデコード

@@ -8,12 +8,6 @@ Public Class ClipTests
         Return New 検索結果画面.履歴保存 With {.タイトル = title, .リンク = link}
     End Function
 
-    Private Shared Sub WriteClips(ByVal folder As String, ParamArray clips As 検索結果画面.履歴保存())
-        Using fs As New FileStream(Path.Combine(folder, "crip.xml"), FileMode.Create)
-            Call New Xml.Serialization.XmlSerializer(GetType(検索結果画面.履歴保存())).Serialize(fs, clips)
-        End Using
-    End Sub
-
     Private Shared Function Titles(ByVal form As Form1) As String()
         Return form.ListBox1.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray()
     End Function

@@ -9,11 +9,7 @@ Public Class StartTests
         Ui.Run(Sub()
                    Dim folder As String = NewFolder()
                    WriteUser(Path.Combine(folder, "user.xml"), Account("rakuten-dev", "yahoo-app", "AKID", "secret"))
-                   Dim clip As New 検索結果画面.履歴保存 With {.タイトル = "2026/12/01 10:00:00【1980】clipped item", .リンク = "http://shop.example/1"}
-                   Using fs As New FileStream(Path.Combine(folder, "crip.xml"), FileMode.Create)
-                       Dim ser As New Xml.Serialization.XmlSerializer(GetType(検索結果画面.履歴保存()))
-                       ser.Serialize(fs, New 検索結果画面.履歴保存() {clip})
-                   End Using
+                   WriteClips(folder, New 検索結果画面.履歴保存 With {.タイトル = "2026/12/01 10:00:00【1980】clipped item", .リンク = "http://shop.example/1"})
                    File.WriteAllText(Path.Combine(folder, "Superscription.exe"), "left over")
 
                    Dim form As Form1 = lowprice_checker.My.MyProject.Forms.Form1

@@ -77,15 +77,16 @@ Public Module Ui
         End Using
     End Sub
 
+    Public Sub WriteClips(ByVal folder As String, ParamArray clips As 検索結果画面.履歴保存())
+        Using fs As New FileStream(Path.Combine(folder, "crip.xml"), FileMode.Create)
+            Call New XmlSerializer(GetType(検索結果画面.履歴保存())).Serialize(fs, clips)
+        End Using
+    End Sub
+
     Public Function ReadClips(ByVal file As String) As 検索結果画面.履歴保存()
         Using fs As New FileStream(file, FileMode.Open)
             Return CType(New XmlSerializer(GetType(検索結果画面.履歴保存())).Deserialize(fs), 検索結果画面.履歴保存())
         End Using
-    End Function
-
-    ''' <summary>Reads user.xml back through Form1's own decryption.</summary>
-    Public Function ReadUser(ByVal form As Form1, ByVal file As String) As String
-        Return form.CrypToText(IO.File.ReadAllText(file))
     End Function
 
     ''' <summary>

@@ -1086,7 +1086,8 @@ Public Class Form1
                 crecv.Invoke("")
 
             ElseIf InStr(titles, not_names) Then
-
+                mc = mc.NextMatch()
+                Continue While
             Else
                 count += 1
                 Dim crecv As New RecvDispDelegate00724(AddressOf RecvDisp00724)

@@ -62,8 +62,9 @@ Public Class SearchTests
     Public Sub YahooTakesRangeAndSortFromTheServiceAndExcludesInTheProgram()
         Ui.Run(Sub()
                    Dim form As Form1 = lowprice_checker.My.MyProject.Forms.Form1
-                   Search(form, Known, "コーヒーミル", "2000", "6000", "電動", 0)
-                   Assert.Equal({2580, 2880, 3380, 3880, 4780}, Prices(form.TextBox7.Text))
+                   ' the item right after the cheapest is excluded: it must not set the lowest price
+                   Search(form, Known, "コーヒーミル", "2000", "6000", "携帯用", 0)
+                   Assert.Equal({2580, 3380, 3880, 4780, 5780}, Prices(form.TextBox7.Text))
                    Assert.Equal("￥2580", form.TextBox11.Text)
                    form.Close()
                End Sub)

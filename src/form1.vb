@@ -498,6 +498,9 @@ Public Class Form1
         TextBox5.Text = ""
         TextBox6.Text = ""
         TextBox7.Text = ""
+        TextBox9.Text = ""
+        TextBox10.Text = ""
+        TextBox11.Text = ""
 
         DataGridView1.Rows.Clear()
         BackgroundWorker1.RunWorkerAsync()

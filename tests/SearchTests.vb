@@ -17,7 +17,7 @@ Public Class SearchTests
         form.TextBox4.Text = exclude
         form.ComboBox1.SelectedIndex = sort
         Dim shown As String() = Nothing
-        Answer(New List(Of String), New Dictionary(Of String, Action(Of Form)) From {
+        Dim answering As Windows.Forms.Timer = Answer(New List(Of String), New Dictionary(Of String, Action(Of Form)) From {
                {"検索結果画面", Sub(results)
                               Dim r As 検索結果画面 = CType(results, 検索結果画面)
                               shown = {r.Label1.Text, r.Label3.Text, r.Label5.Text}
@@ -25,6 +25,7 @@ Public Class SearchTests
                           End Sub}})
         form.Button1.PerformClick()
         WaitFor(Function() shown IsNot Nothing AndAlso Not form.BackgroundWorker1.IsBusy)
+        answering.Stop()
         Return shown
     End Function
 
@@ -75,6 +76,8 @@ Public Class SearchTests
         Ui.Run(Sub()
                    Dim form As Form1 = lowprice_checker.My.MyProject.Forms.Form1
                    Assert.Equal({"￥1680", "￥1580", "￥1780"}, Search(form, Known, "コーヒーミル", "", "", "", 0))
+                   ' again in the same window: Rakuten and Yahoo find nothing, so no lowest price is left from before
+                   Assert.Equal({"", "￥1580", ""}, Search(form, Known, "コーヒーミル", "100", "200", "", 0))
                    Assert.Equal("最安値チェッカー 1.4", form.Text)
                    Assert.True(form.GroupBox1.Enabled)
                    form.Close()

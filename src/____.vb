@@ -303,7 +303,7 @@ Public Class ユーザー
         sw.Close()
 
         flugs = "OK"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

@@ -125,7 +125,7 @@ Public Class ユーザー
             End Using
             CrypToText = System.Text.Encoding.Unicode.GetString(resBuff)
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
     Public Shared Function GetMdiClient(ByVal f As Form) _
@@ -156,12 +156,11 @@ Public Class ユーザー
             sw.Write(base64)
             sw.Close()
             If System.IO.File.Exists(filepath) Then
-                Dim fs As IO.FileStream
                 Dim bkupData() As MyStruct
-                fs = New IO.FileStream(filepath, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim ser1 As New XmlSerializer(GetType(MyStruct()))
-                bkupData = CType(ser1.Deserialize(fs), MyStruct())
-                fs.Close()
+                Using fs As New IO.FileStream(filepath, IO.FileMode.Open, IO.FileAccess.Read)
+                    Dim ser1 As New XmlSerializer(GetType(MyStruct()))
+                    bkupData = CType(ser1.Deserialize(fs), MyStruct())
+                End Using
                 For Each data As MyStruct In bkupData
                     Dim a As MyStruct = data
                     Dim sss As MyStruct = CType(a, MyStruct)
@@ -188,6 +187,7 @@ Public Class ユーザー
             End If
 
         Catch ex As Exception
+            MessageBox.Show("ユーザー情報を読み込めませんでした。" & vbNewLine & vbNewLine & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private flugs As Object

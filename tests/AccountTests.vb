@@ -36,4 +36,28 @@ Public Class AccountTests
                    again.Close()
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub UserXmlTheDialogCannotReadIsKeptAndReported()
+        Ui.Run(Sub()
+                   Dim folder As String = NewFolder()
+                   Dim user As String = Path.Combine(folder, "user.xml")
+                   WriteUser(user, Account("rakuten-dev", "yahoo-app", "AKID", "secret"))
+                   Dim form As Form1 = lowprice_checker.My.MyProject.Forms.Form1
+                   form.Show()
+                   ' put back unencrypted while the program runs, as the distributor ships it
+                   WriteUser(user, Account("plain-dev", "yahoo-app", "AKID", "secret"))
+                   Dim seen As New List(Of String)
+                   ' the dialog reports while it loads, then opens: it is closed after the report
+                   Answer(seen, New Dictionary(Of String, Action(Of Form)) From {
+                          {"エラー", Sub(box)
+                                      box.DialogResult = DialogResult.OK
+                                      Answer(seen, New Dictionary(Of String, Action(Of Form)) From {{"ユーザーアカウント登録画面", Sub(dialog) dialog.Close()}})
+                                  End Sub}})
+                   GetType(Form).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {New KeyEventArgs(Keys.R Or Keys.Alt Or Keys.Shift)})
+                   Assert.Equal({"エラー", "ユーザーアカウント登録画面"}, seen)
+                   Assert.Contains("<楽天デベロッパーID>plain-dev</楽天デベロッパーID>", File.ReadAllText(user))
+                   form.Close()
+               End Sub)
+    End Sub
 End Class

@@ -270,7 +270,7 @@ Public Class Form1
                         ListBox11.Items.Add(aa)
                     Next
                     If ListBox11.Items.Count = 0 Then
-
+                        Throw New InvalidDataException()
                     Else
                         ListBox11.SelectedIndex = 0
 
@@ -393,6 +393,7 @@ Public Class Form1
                     File.Copy(srcFileName, dstFileName, True)
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
+                    Throw
                 End Try
                 fll = "HG"
                 バ(srcFileName)
@@ -434,8 +435,11 @@ Public Class Form1
             Dim itm As 検索結果画面.履歴保存
             Dim elize As XmlSerializer
             elize = New XmlSerializer(GetType(検索結果画面.履歴保存()))
-            Dim records As 検索結果画面.履歴保存()
-            records = CType(elize.Deserialize(fs), 検索結果画面.履歴保存())
+            Dim records As 検索結果画面.履歴保存() = {}
+            Try
+                records = CType(elize.Deserialize(fs), 検索結果画面.履歴保存())
+            Catch ex As Exception
+            End Try
             fs.Close()
             For Each itm In records
                 ListBox1.Items.Add(itm)

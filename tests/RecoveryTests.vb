@@ -3,11 +3,13 @@ Imports System.IO
 ''' <summary>The start's paths that talk to the update server and the distributor's FTP server (both stand-ins in stubs/).</summary>
 Public Class RecoveryTests
 
-    <Fact>
-    Public Sub BrokenUserXmlIsReplacedByTheDistributorsCopy()
+    <Theory>
+    <InlineData("broken")>
+    <InlineData("<?xml version=""1.0""?><ArrayOfMyStruct></ArrayOfMyStruct>")>
+    Public Sub BrokenOrEmptyUserXmlIsReplacedByTheDistributorsCopy(ByVal content As String)
         Ui.Run(Sub()
                    Dim folder As String = NewFolder()
-                   File.WriteAllText(Path.Combine(folder, "user.xml"), "broken")
+                   File.WriteAllText(Path.Combine(folder, "user.xml"), content)
                    Dim form As Form1 = lowprice_checker.My.MyProject.Forms.Form1
                    form.Show()
                    Assert.Equal("rakuten-dev", CType(form.ListBox11.SelectedItem, ユーザー.MyStruct).楽天デベロッパーID)

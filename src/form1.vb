@@ -540,7 +540,7 @@ Public Class Form1
 
             uri += "&operation=ItemSearch"
             uri += "&version=2010-09-15"
-            uri += "&keyword=" & HttpUtility.HtmlEncode(TextBox1.Text)
+            uri += "&keyword=" & HttpUtility.UrlEncode(TextBox1.Text)
             uri += "&availability=1"
             uri += "&imageFlag=1"
             If sorts = 0 Then
@@ -559,7 +559,7 @@ Public Class Form1
             End If
             If not_names <> "" Then
 
-                uri += "&NGKeyword=" & HttpUtility.HtmlEncode(TextBox4.Text)
+                uri += "&NGKeyword=" & HttpUtility.UrlEncode(TextBox4.Text)
 
             End If
 
@@ -608,11 +608,11 @@ Public Class Form1
             If sorts = 0 Then
 
                 If count = 1 Then
-                    TextBox9.Text = "￥" & prices
+                    Me.Invoke(Sub() TextBox9.Text = "￥" & prices)
                 End If
             ElseIf sorts = 1 Then
                 If count = 10 Then
-                    TextBox9.Text = "￥" & prices
+                    Me.Invoke(Sub() TextBox9.Text = "￥" & prices)
                 End If
             End If
 
@@ -642,7 +642,7 @@ Public Class Form1
                 Me.Invoke(d, New Object() {buffs})
             Else
 
-                TextBox5.AppendText("<p>【" & count & "】--------------------------<br />" & titles.Substring(0, 14) & "<br />" & "<font size=" & Chr(34) & "6" & Chr(34) & ">" & "<span style=" & Chr(34) & "color:#ff0000;" & Chr(34) & ">" & "￥" & prices & "</span>" & "</font>" & "<br />" & "<a href=" & Chr(34) & urls & Chr(34) & "><img src=" & Chr(34) & images & Chr(34) & " alt=" & Chr(34) & prices & Chr(34) & " title=" & Chr(34) & titles & Chr(34) & "></a>" & "<br />" & "<center><input type=" & Chr(34) & "button" & Chr(34) & " value=" & Chr(34) & "クリップする" & Chr(34) & " alt=" & Chr(34) & titles.Substring(0, 14) & Chr(34) & " alt2=" & Chr(34) & prices & Chr(34) & " alt3=" & Chr(34) & urls & Chr(34) & " alt4=" & Chr(34) & images & Chr(34) & Chr(34) & " ></center>" & "</p>" & vbNewLine & vbNewLine)
+                TextBox5.AppendText("<p>【" & count & "】--------------------------<br />" & Strings.Left(titles, 14) & "<br />" & "<font size=" & Chr(34) & "6" & Chr(34) & ">" & "<span style=" & Chr(34) & "color:#ff0000;" & Chr(34) & ">" & "￥" & prices & "</span>" & "</font>" & "<br />" & "<a href=" & Chr(34) & urls & Chr(34) & "><img src=" & Chr(34) & images & Chr(34) & " alt=" & Chr(34) & prices & Chr(34) & " title=" & Chr(34) & titles & Chr(34) & "></a>" & "<br />" & "<center><input type=" & Chr(34) & "button" & Chr(34) & " value=" & Chr(34) & "クリップする" & Chr(34) & " alt=" & Chr(34) & Strings.Left(titles, 14) & Chr(34) & " alt2=" & Chr(34) & prices & Chr(34) & " alt3=" & Chr(34) & urls & Chr(34) & " alt4=" & Chr(34) & images & Chr(34) & Chr(34) & " ></center>" & "</p>" & vbNewLine & vbNewLine)
 
                 Me.Text = count & "件の楽天商品を取得"
             End If
@@ -788,6 +788,10 @@ Public Class Form1
         While mc.Success
 
 
+            titles = ""
+            prices = ""
+            urls = ""
+            images = ""
             タイトル(mc.Value)
 
             価格(mc.Value)
@@ -813,10 +817,10 @@ Public Class Form1
             End If
 
             If sorts = 0 Then
-                TextBox10.Text = "￥" & DataGridView1.Item(0, 0).Value
+                Me.Invoke(Sub() TextBox10.Text = "￥" & DataGridView1.Item(0, 0).Value)
             ElseIf sorts = 1 Then
                 Try
-                    TextBox10.Text = "￥" & DataGridView1.Item(0, 9).Value
+                    Me.Invoke(Sub() TextBox10.Text = "￥" & DataGridView1.Item(0, 9).Value)
                 Catch ex As Exception
                 End Try
 
@@ -1009,7 +1013,7 @@ Public Class Form1
                     End If
 
 
-                    TextBox6.AppendText("<p>【" & count + 1 & "】--------------------------<br />" & DataGridView1.Item(1, count).Value.Substring(0, 14) & "<br />" & "<font size=" & Chr(34) & "6" & Chr(34) & ">" & "<span style=" & Chr(34) & "color:#ff0000;" & Chr(34) & ">" & "￥" & DataGridView1.Item(0, count).Value & "</span>" & "</font>" & "<br />" & "<a href=" & Chr(34) & DataGridView1.Item(3, count).Value & Chr(34) & "><img src=" & Chr(34) & DataGridView1.Item(2, count).Value & Chr(34) & " alt=" & Chr(34) & DataGridView1.Item(1, count).Value & Chr(34) & "></a>" & "<br />" & "<center><input type=" & Chr(34) & "button" & Chr(34) & " value=" & Chr(34) & "クリップする" & Chr(34) & " alt=" & Chr(34) & DataGridView1.Item(1, count).Value.Substring(0, 14) & Chr(34) & " alt2=" & Chr(34) & DataGridView1.Item(0, count).Value & Chr(34) & " alt3=" & Chr(34) & DataGridView1.Item(3, count).Value & Chr(34) & " alt4=" & Chr(34) & DataGridView1.Item(2, count).Value & Chr(34) & Chr(34) & " ></center>" & "</p>" & vbNewLine & vbNewLine)
+                    TextBox6.AppendText("<p>【" & count + 1 & "】--------------------------<br />" & Strings.Left(DataGridView1.Item(1, count).Value, 14) & "<br />" & "<font size=" & Chr(34) & "6" & Chr(34) & ">" & "<span style=" & Chr(34) & "color:#ff0000;" & Chr(34) & ">" & "￥" & DataGridView1.Item(0, count).Value & "</span>" & "</font>" & "<br />" & "<a href=" & Chr(34) & DataGridView1.Item(3, count).Value & Chr(34) & "><img src=" & Chr(34) & DataGridView1.Item(2, count).Value & Chr(34) & " alt=" & Chr(34) & DataGridView1.Item(1, count).Value & Chr(34) & "></a>" & "<br />" & "<center><input type=" & Chr(34) & "button" & Chr(34) & " value=" & Chr(34) & "クリップする" & Chr(34) & " alt=" & Chr(34) & Strings.Left(DataGridView1.Item(1, count).Value, 14) & Chr(34) & " alt2=" & Chr(34) & DataGridView1.Item(0, count).Value & Chr(34) & " alt3=" & Chr(34) & DataGridView1.Item(3, count).Value & Chr(34) & " alt4=" & Chr(34) & DataGridView1.Item(2, count).Value & Chr(34) & Chr(34) & " ></center>" & "</p>" & vbNewLine & vbNewLine)
                     count += 1
                     Me.Text = count & "件のアマゾン商品を取得"
                 Loop
@@ -1037,7 +1041,7 @@ Public Class Form1
             uri += "&affiliate_id=" & myStruct.ヤフーアフィリエイトID
 
 
-            uri += "&query=" & HttpUtility.HtmlEncode(TextBox1.Text) & "&hits=50"
+            uri += "&query=" & HttpUtility.UrlEncode(TextBox1.Text) & "&hits=50"
             If sorts = 0 Then
 
                 uri += "&sort=%2bprice"
@@ -1103,11 +1107,11 @@ Public Class Form1
             If sorts = 0 Then
 
                 If count = 1 Then
-                    TextBox11.Text = "￥" & prices
+                    Me.Invoke(Sub() TextBox11.Text = "￥" & prices)
                 End If
             ElseIf sorts = 1 Then
                 If count = 11 Then
-                    TextBox11.Text = "￥" & prices
+                    Me.Invoke(Sub() TextBox11.Text = "￥" & prices)
                 End If
             End If
 
@@ -1205,7 +1209,7 @@ Public Class Form1
                 d = New RecvDispDelegate007(AddressOf RecvDisp00724)
                 Me.Invoke(d, New Object() {buffs})
             Else
-                TextBox7.AppendText("<p>【" & count & "】--------------------------<br />" & titles.Substring(0, 14) & "<br />" & "<font size=" & Chr(34) & "6" & Chr(34) & ">" & "<span style=" & Chr(34) & "color:#ff0000;" & Chr(34) & ">" & "￥" & prices & "</span>" & "</font>" & "<br />" & "<a href=" & Chr(34) & urls & Chr(34) & "><img src=" & Chr(34) & images & Chr(34) & " alt=" & Chr(34) & titles & Chr(34) & "></a>" & "<br />" & "<center><input type=" & Chr(34) & "button" & Chr(34) & " value=" & Chr(34) & "クリップする" & Chr(34) & " alt=" & Chr(34) & titles.Substring(0, 14) & Chr(34) & " alt2=" & Chr(34) & prices & Chr(34) & " alt3=" & Chr(34) & urls & Chr(34) & " alt4=" & Chr(34) & images & Chr(34) & Chr(34) & " ></center>" & "</p>" & vbNewLine & vbNewLine)
+                TextBox7.AppendText("<p>【" & count & "】--------------------------<br />" & Strings.Left(titles, 14) & "<br />" & "<font size=" & Chr(34) & "6" & Chr(34) & ">" & "<span style=" & Chr(34) & "color:#ff0000;" & Chr(34) & ">" & "￥" & prices & "</span>" & "</font>" & "<br />" & "<a href=" & Chr(34) & urls & Chr(34) & "><img src=" & Chr(34) & images & Chr(34) & " alt=" & Chr(34) & titles & Chr(34) & "></a>" & "<br />" & "<center><input type=" & Chr(34) & "button" & Chr(34) & " value=" & Chr(34) & "クリップする" & Chr(34) & " alt=" & Chr(34) & Strings.Left(titles, 14) & Chr(34) & " alt2=" & Chr(34) & prices & Chr(34) & " alt3=" & Chr(34) & urls & Chr(34) & " alt4=" & Chr(34) & images & Chr(34) & Chr(34) & " ></center>" & "</p>" & vbNewLine & vbNewLine)
                 Me.Text = count & "件のヤフー商品を取得"
             End If
         Catch ex As Exception

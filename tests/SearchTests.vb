@@ -33,6 +33,10 @@ Public Class SearchTests
         Return Regex.Matches(html, "￥(\d+)</span>").Cast(Of Match).Select(Function(m) CInt(m.Groups(1).Value)).ToArray()
     End Function
 
+    Private Shared Function Images(ByVal html As String) As String()
+        Return Regex.Matches(html, "<img src=""([^""]*)""").Cast(Of Match).Select(Function(m) m.Groups(1).Value).ToArray()
+    End Function
+
     Private Shared ReadOnly Known As ユーザー.MyStruct = Account("rakuten-dev", "yahoo-app", "AKID", "secret")
 
     <Fact>
@@ -67,6 +71,21 @@ Public Class SearchTests
                    Search(form, Known, "コーヒーミル", "2000", "6000", "携帯用", 0)
                    Assert.Equal({2580, 3380, 3880, 4780, 5780}, Prices(form.TextBox7.Text))
                    Assert.Equal("￥2580", form.TextBox11.Text)
+                   form.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShortTitlesAndAnItemWithoutImageAreListedAsTheyAre()
+        Ui.Run(Sub()
+                   Dim form As Form1 = lowprice_checker.My.MyProject.Forms.Form1
+                   ' "ケトル 銅製" is shorter than the 14 letters each pane shows; Amazon sends it with no image
+                   Search(form, Known, "ケトル", "", "", "", 0)
+                   Assert.Equal({2780, 3980}, Prices(form.TextBox5.Text))
+                   Assert.Equal({2780, 3980}, Prices(form.TextBox6.Text))
+                   Assert.Equal({2780, 3980}, Prices(form.TextBox7.Text))
+                   Assert.Contains("<br />ケトル 銅製<br />", form.TextBox6.Text)
+                   Assert.Equal({"http://img.example/amazon/kettle.jpg", ""}, Images(form.TextBox6.Text))
                    form.Close()
                End Sub)
     End Sub

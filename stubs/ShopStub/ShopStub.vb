@@ -3,7 +3,8 @@
 ' update server (updates.example). It is not those services: it listens as the program's HTTP
 ' proxy (http_proxy=http://127.0.0.1:PORT), takes each request by its original host, and answers
 ' from the data folder:
-'   catalog.tsv   shop, title, price, image URL, link: one item a line
+'   catalog.tsv   shop, title, price, image URL, link: one item a line (Amazon sends no image
+'                 for an item without an image URL, as its API does)
 '   accounts.tsv  shop, ID, secret key: the IDs each shop knows (and Amazon's secret keys)
 '   index.html    the update server's page, read on each request and served as Shift_JIS
 ' Superscription.exe is served from this program's own folder.
@@ -79,7 +80,7 @@ Module ShopStub
         Dim items = Found("amazon", query("Keywords"), Nothing, Nothing, Nothing, Nothing, Nothing, 10)
         Dim xml As New StringBuilder("<ItemSearchResponse><Items><Request><IsValid>True</IsValid></Request><TotalResults>" & items.Count & "</TotalResults>" & vbLf)
         For Each item In items
-            xml.Append("<Item><DetailPageURL>" & item.Link & "</DetailPageURL><MediumImage><URL>" & item.Image & "</URL></MediumImage><ItemAttributes><Title>" & item.Title & "</Title></ItemAttributes><Offers><Offer><OfferListing><Price><Amount>" & item.Price & "</Amount><CurrencyCode>JPY</CurrencyCode></Price></OfferListing></Offer></Offers></Item>" & vbLf)
+            xml.Append("<Item><DetailPageURL>" & item.Link & "</DetailPageURL>" & If(item.Image = "", "", "<MediumImage><URL>" & item.Image & "</URL></MediumImage>") & "<ItemAttributes><Title>" & item.Title & "</Title></ItemAttributes><Offers><Offer><OfferListing><Price><Amount>" & item.Price & "</Amount><CurrencyCode>JPY</CurrencyCode></Price></OfferListing></Offer></Offers></Item>" & vbLf)
         Next
         SendXml(response, 200, xml.Append("</Items></ItemSearchResponse>").ToString())
     End Sub

@@ -1246,6 +1246,7 @@ Public Class Form1
     Private Sub ListBox1_SelectedIndexChangedｓ(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
 
 
+        If ListBox1.SelectedItem Is Nothing Then Exit Sub
         Dim rtMyStruct As 検索結果画面.履歴保存 = ListBox1.SelectedItem
         System.Diagnostics.Process.Start(rtMyStruct.リンク)
 

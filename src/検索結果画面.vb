@@ -34,7 +34,7 @@ Public Class 検索結果画面
         Dim url As String = Nothing
         ' An INPUT button carries the item in its attributes: alt is the name, alt2 the price,
         ' alt3 the link and alt4 the image. Clicking it clips at once, with no menu.
-        If el.TagName = "INPUT" Or el.TagName = "INPUT" Then
+        If el.TagName = "INPUT" Then
             names2 = el.GetAttribute("alt")
             prices = el.GetAttribute("alt2")
             URLSS = el.GetAttribute("alt3")
@@ -44,7 +44,7 @@ Public Class 検索結果画面
             If Not el.Parent Is Nothing Then
                 ' Only a click whose element sits directly inside an A is treated as a link;
                 ' deeper nesting is ignored.
-                If el.Parent.TagName = "A" Or el.Parent.TagName = "A" Then
+                If el.Parent.TagName = "A" Then
                     url = el.Parent.GetAttribute("href")
                     ' Only absolute http or https addresses reach Process.Start, so other schemes
                     ' are never handed to the shell.
@@ -69,14 +69,14 @@ Public Class 検索結果画面
 
         Dim url As String = Nothing
 
-        If el.TagName = "A" Or el.TagName = "A" Then
+        If el.TagName = "A" Then
 
             url = el.GetAttribute("href")
 
 
         ElseIf Not el.Parent Is Nothing Then
 
-            If el.TagName = "P" Or el.TagName = "P" Then
+            If el.TagName = "P" Then
 
                 names = Regex.Replace(el.InnerHtml, ".*IMG title=.", "")
                 names = Regex.Replace(names, "alt.*", "")
@@ -158,7 +158,7 @@ Public Class 検索結果画面
         Dim el As HtmlElement = WebBrowser2.Document.GetElementFromPoint(e.MousePosition)
 
         Dim url As String = Nothing
-        If el.TagName = "INPUT" Or el.TagName = "INPUT" Then
+        If el.TagName = "INPUT" Then
             names2 = el.GetAttribute("alt")
             prices = el.GetAttribute("alt2")
             URLSS = el.GetAttribute("alt3")
@@ -166,7 +166,7 @@ Public Class 検索結果画面
             Call クリップするToolStripMenuItem1_Click()
         Else
             If Not el.Parent Is Nothing Then
-                If el.Parent.TagName = "A" Or el.Parent.TagName = "A" Then
+                If el.Parent.TagName = "A" Then
                     url = el.Parent.GetAttribute("href")
                     If Not IsWebUrl(url) Then url = Nothing
                 End If
@@ -192,14 +192,14 @@ Public Class 検索結果画面
 
         Dim url As String = Nothing
 
-        If el.TagName = "A" Or el.TagName = "A" Then
+        If el.TagName = "A" Then
 
             url = el.GetAttribute("href")
 
 
         ElseIf Not el.Parent Is Nothing Then
 
-            If el.TagName = "P" Or el.TagName = "P" Then
+            If el.TagName = "P" Then
 
                 names = Regex.Replace(el.InnerHtml, ".*IMG title=.", "")
                 names = Regex.Replace(names, "alt.*", "")
@@ -267,7 +267,7 @@ Public Class 検索結果画面
         Dim el As HtmlElement = WebBrowser3.Document.GetElementFromPoint(e.MousePosition)
 
         Dim url As String = Nothing
-        If el.TagName = "INPUT" Or el.TagName = "INPUT" Then
+        If el.TagName = "INPUT" Then
             names2 = el.GetAttribute("alt")
             prices = el.GetAttribute("alt2")
             URLSS = el.GetAttribute("alt3")
@@ -275,7 +275,7 @@ Public Class 検索結果画面
             Call クリップするToolStripMenuItem2_Click()
         Else
             If Not el.Parent Is Nothing Then
-                If el.Parent.TagName = "A" Or el.Parent.TagName = "A" Then
+                If el.Parent.TagName = "A" Then
                     url = el.Parent.GetAttribute("href")
                     If Not IsWebUrl(url) Then url = Nothing
                 End If
@@ -298,7 +298,7 @@ Public Class 検索結果画面
         Dim obj As Object
         Dim url As String = Nothing
         obj = element.DomElement
-        If element.TagName = "A" Or element.TagName = "A" Then
+        If element.TagName = "A" Then
 
             url = element.GetAttribute("href")
 

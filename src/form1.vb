@@ -159,9 +159,6 @@ Public Class Form1
 
         TextBox8.Text = Directory.GetCurrentDirectory()
 
-        Dim runtimeVersion As String = _
-            System.Reflection.Assembly.GetExecutingAssembly().ImageRuntimeVersion
-
         '自動更新
         更新確認()
         If final = "OK" Then
@@ -686,7 +683,6 @@ Public Class Form1
     End Sub
 
     Private Sub アマゾン画像価格(ByVal str As String)
-        Dim origin As String = str
 
 
         str = Replace(str, "</itemPrice>", "</itemPrice>" & vbNewLine)
@@ -729,8 +725,6 @@ Public Class Form1
 
     Private Sub アマゾン()
         Dim myStruct As ユーザー.MyStruct = ListBox11.SelectedItem
-        Dim utf As Encoding = Encoding.GetEncoding("UTF-8")
-        Dim KeywordCoded As String = HttpUtility.UrlEncode(TextBox1.Text, utf)
         Dim endpoint As String = "webservices.amazon.co.jp"
         Dim accessKey1 As String = myStruct.ＡＭＡＺＯＮアソシエイトID
         Dim secretKey As String = myStruct.ＡＭＡＺＯＮアクセスキー
@@ -757,8 +751,6 @@ Public Class Form1
 
 
             Dim requestUrl As String = ""
-            Dim settings As New XmlReaderSettings()
-            settings.IgnoreWhitespace = True
             requestUrl = MakeRequest(endpoint, secretKey, params)
 
             Dim webClient As New System.Net.WebClient
@@ -1159,7 +1151,6 @@ Public Class Form1
 
     Private Sub ヤフー価格(ByVal str As String)
 
-        Dim origin As String = str
 
 
         str = Replace(str, "</Price>", "</Price>" & vbNewLine)

@@ -162,16 +162,13 @@ Public Class ユーザー
                     bkupData = CType(ser1.Deserialize(fs), MyStruct())
                 End Using
                 For Each data As MyStruct In bkupData
-                    Dim a As MyStruct = data
-                    Dim sss As MyStruct = CType(a, MyStruct)
-
-                    TextBox1.Text = sss.ヤフーアフィリエイトID
-                    TextBox2.Text = sss.ヤフーアプリケーションID
-                    TextBox3.Text = sss.楽天アフィリエイトID
-                    TextBox4.Text = sss.楽天デベロッパーID
-                    TextBox5.Text = sss.ＡＭＡＺＯＮアソシエイトID
-                    TextBox6.Text = sss.ＡＭＡＺＯＮアクセスキー
-                    TextBox10.Text = sss.アソシエイトＩＤ
+                    TextBox1.Text = data.ヤフーアフィリエイトID
+                    TextBox2.Text = data.ヤフーアプリケーションID
+                    TextBox3.Text = data.楽天アフィリエイトID
+                    TextBox4.Text = data.楽天デベロッパーID
+                    TextBox5.Text = data.ＡＭＡＺＯＮアソシエイトID
+                    TextBox6.Text = data.ＡＭＡＺＯＮアクセスキー
+                    TextBox10.Text = data.アソシエイトＩＤ
 
 
                 Next
@@ -227,8 +224,7 @@ Public Class ユーザー
                 bkDatae = CType(ser2.Deserialize(ff), MyStruct())
                 ff.Close()
                 For Each data As MyStruct In bkDatae
-                    Dim aaa As MyStruct = data
-                    Form1.ListBox11.Items.Add(aaa)
+                    Form1.ListBox11.Items.Add(data)
 
 
                 Next
@@ -286,8 +282,6 @@ Public Class ユーザー
             CType(sers.Deserialize(fss), MyStruct())
         fss.Close()
         For Each dataa As MyStruct In bkupDatasuuuu
-            Dim xxx As MyStruct = CType(dataa, MyStruct)
-
             DirectCast(Owner, lowprice_checker.Form1).ListBox11.Items.Add(dataa)
         Next
         DirectCast(Owner, lowprice_checker.Form1).ListBox11.SelectedIndex = 0
@@ -308,52 +302,44 @@ Public Class ユーザー
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim sebu As String = "http://shopping.yahoo.co.jp/affiliate/affiliate_id/"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim sebu As String = "http://e.developer.yahoo.co.jp/webservices/usage_data"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim sebu As String = "https://webservice.rakuten.co.jp/account_affiliate_id/"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
 
 
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim sebu As String = "https://webservice.rakuten.co.jp/account_developer_id/"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim sebu As String = "https://aws-portal.amazon.com/gp/aws/developer/account/index.html?ie=UTF8&action=access-key"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim sebu As String = "https://aws-portal.amazon.com/gp/aws/developer/account/index.html?ie=UTF8&action=access-key"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim sebu As String = "http://www.d-064.com/han/dws_han.php"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim sebu As String = "https://affiliate.amazon.co.jp/gp/associates/network/main.html"
-        Dim p As System.Diagnostics.Process
-        p = System.Diagnostics.Process.Start(sebu)
+        System.Diagnostics.Process.Start(sebu)
     End Sub
 
     'ユーザー情報の保存

@@ -295,9 +295,7 @@ Public Class 検索結果画面
     End Sub
     Private Sub Document_Clicks3(ByVal sender As Object, ByVal e As HtmlElementEventArgs)
         Dim element As HtmlElement = WebBrowser3.Document.GetElementFromPoint(e.MousePosition)
-        Dim obj As Object
         Dim url As String = Nothing
-        obj = element.DomElement
         If element.TagName = "A" Then
 
             url = element.GetAttribute("href")

@@ -226,7 +226,7 @@ Public Class Form1
     End Sub
 
 
-    Sub バ(ByVal str As String)
+    Sub ユーザー情報読込(ByVal str As String)
         Try
             Dim fs As StreamReader
             fs = New StreamReader(str, UTF8noBOM)
@@ -370,7 +370,7 @@ Public Class Form1
             Dim check_root = TextBox8.Text & "\user.xml"
 
             If File.Exists(check_root) Then
-                バ(TextBox8.Text & "\user.xml")
+                ユーザー情報読込(TextBox8.Text & "\user.xml")
                 Exit Sub
 
             End If
@@ -393,7 +393,7 @@ Public Class Form1
                     Throw
                 End Try
                 fll = "HG"
-                バ(srcFileName)
+                ユーザー情報読込(srcFileName)
 
                 Exit Sub
             Else
@@ -1234,7 +1234,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChangedｓ(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
+    Private Sub ListBox1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.DoubleClick
 
 
         If ListBox1.SelectedItem Is Nothing Then Exit Sub

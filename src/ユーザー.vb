@@ -14,17 +14,17 @@ Public Class ユーザー
         Dim dataBuff As Byte()
 
         ' TripleDESクラスのインスタンスを作成
-        Dim rijndael As New TripleDESCryptoServiceProvider
+        Dim des As New TripleDESCryptoServiceProvider
 
 
         ' 共通鍵設定
-        rijndael.Key = key
-        rijndael.IV = iv
+        des.Key = key
+        des.IV = iv
 
 
         '暗号化変換子取得
         Dim cryptArray = _
-         rijndael.CreateEncryptor()
+         des.CreateEncryptor()
 
 
         ' 暗号化するためのMemoryStream
@@ -77,22 +77,22 @@ Public Class ユーザー
 
 
             '暗号化された文字列はStringのままでは保存されないため文字列をbyte[]にデコード
-            Dim plaintext As Byte() = _
+            Dim crypt As Byte() = _
              Convert.FromBase64String(crypText)
 
 
             ' TripleDESクラスのインスタンスを作成
-            Dim rijndael = _
+            Dim des = _
              New System.Security.Cryptography.TripleDESCryptoServiceProvider()
 
             ' 共通鍵設定
-            rijndael.Key = keyBuff
-            rijndael.IV = ivBuff
+            des.Key = keyBuff
+            des.IV = ivBuff
 
 
             '復号化変換子取得
             Dim cryptArray As System.Security.Cryptography.ICryptoTransform
-            cryptArray = rijndael.CreateDecryptor()
+            cryptArray = des.CreateDecryptor()
 
             '暗号化を解くためのMemoryStream 
             Using msEncrypt = _
@@ -108,7 +108,7 @@ Public Class ユーザー
                  System.Security.Cryptography.CryptoStreamMode.Write)
                     Try
                         'CryptoStreamから暗号解読実行書き込み 
-                        decsEncrypt.Write(plaintext, 0, plaintext.Length)
+                        decsEncrypt.Write(crypt, 0, crypt.Length)
                         decsEncrypt.FlushFinalBlock()
 
 
@@ -151,9 +151,9 @@ Public Class ユーザー
             Dim abc As String = sr.ReadToEnd()
             sr.Close()
 
-            Dim base64 As String = CrypToText(abc)
+            Dim xml As String = CrypToText(abc)
             Dim sw As New System.IO.StreamWriter(filepath, False, UTF8noBOM)
-            sw.Write(base64)
+            sw.Write(xml)
             sw.Close()
             If System.IO.File.Exists(filepath) Then
                 Dim bkupData() As MyStruct
@@ -188,7 +188,7 @@ Public Class ユーザー
         End Try
     End Sub
     Private flugs As Object
-    Private Sub Form1_Closing(ByVal sender As Object, _
+    Private Sub ユーザー_Closing(ByVal sender As Object, _
       ByVal e As System.ComponentModel.CancelEventArgs) _
       Handles Me.Closing
         If flugs = "OK" Then

@@ -540,10 +540,10 @@ Public Class Form1
             uri += "&keyword=" & HttpUtility.UrlEncode(TextBox1.Text)
             uri += "&availability=1"
             uri += "&imageFlag=1"
-            If sorts = 0 Then
+            If sorts = enmSort.ASC Then
 
                 uri += "&sort=%2bitemPrice"
-            ElseIf sorts = 1 Then
+            ElseIf sorts = enmSort.DESC Then
                 uri += "&sort=%2ditemPrice"
             End If
             If lows <> "" Then
@@ -602,12 +602,12 @@ Public Class Form1
             count += 1
             Dim crecv As New RecvDispDelegate007(AddressOf RecvDisp007)
             crecv.Invoke("")
-            If sorts = 0 Then
+            If sorts = enmSort.ASC Then
 
                 If count = 1 Then
                     Me.Invoke(Sub() TextBox9.Text = "￥" & prices)
                 End If
-            ElseIf sorts = 1 Then
+            ElseIf sorts = enmSort.DESC Then
                 If count = 10 Then
                     Me.Invoke(Sub() TextBox9.Text = "￥" & prices)
                 End If
@@ -808,9 +808,9 @@ Public Class Form1
                 arecv.Invoke("")
             End If
 
-            If sorts = 0 Then
+            If sorts = enmSort.ASC Then
                 Me.Invoke(Sub() TextBox10.Text = "￥" & DataGridView1.Item(0, 0).Value)
-            ElseIf sorts = 1 Then
+            ElseIf sorts = enmSort.DESC Then
                 Try
                     Me.Invoke(Sub() TextBox10.Text = "￥" & DataGridView1.Item(0, 9).Value)
                 Catch ex As Exception
@@ -941,10 +941,10 @@ Public Class Form1
                 'リストボックスに要素追加
                 DataGridView1.Rows.Add(results)
 
-                If sorts = 0 Then
+                If sorts = enmSort.ASC Then
                     DataGridView1.Sort(DataGridView1.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
 
-                ElseIf sorts = 1 Then
+                ElseIf sorts = enmSort.DESC Then
                     DataGridView1.Sort(DataGridView1.Columns(0), System.ComponentModel.ListSortDirection.Descending)
 
 
@@ -1034,10 +1034,10 @@ Public Class Form1
 
 
             uri += "&query=" & HttpUtility.UrlEncode(TextBox1.Text) & "&hits=50"
-            If sorts = 0 Then
+            If sorts = enmSort.ASC Then
 
                 uri += "&sort=%2bprice"
-            ElseIf sorts = 1 Then
+            ElseIf sorts = enmSort.DESC Then
                 uri += "&sort=%2dprice"
             End If
             If lows <> "" Then
@@ -1096,12 +1096,12 @@ Public Class Form1
                 Dim crecv As New RecvDispDelegate00724(AddressOf RecvDisp00724)
                 crecv.Invoke("")
             End If
-            If sorts = 0 Then
+            If sorts = enmSort.ASC Then
 
                 If count = 1 Then
                     Me.Invoke(Sub() TextBox11.Text = "￥" & prices)
                 End If
-            ElseIf sorts = 1 Then
+            ElseIf sorts = enmSort.DESC Then
                 If count = 11 Then
                     Me.Invoke(Sub() TextBox11.Text = "￥" & prices)
                 End If
